@@ -1,5 +1,9 @@
 Public Partial Class houjyouki
 
+    Public Sub New()
+        InitializeComponent()
+    End Sub
+
     Protected Overrides Sub OnNavigatedTo(ByVal e As System.Windows.Navigation.NavigationEventArgs)
         Dim c As New ContentXmlReader
 
