@@ -27,7 +27,7 @@ Public Partial Class App
             Dim errorMsg As String = e.ExceptionObject.Message + e.ExceptionObject.StackTrace
             ' A double quote would end the JavaScript string literal built below, and a raw CRLF
             ' would split it across lines.
-            errorMsg = errorMsg.Replace(""""c, "'"c).Replace(ChrW(13) & ChrW(10), "\n")
+            errorMsg = errorMsg.Replace(""""c, "'"c).Replace(vbCrLf, "\n")
 
             ' Any failure while reporting is swallowed, so reporting never raises a second error.
             System.Windows.Browser.HtmlPage.Window.Eval("throw new Error(""Unhandled Error in Silverlight Application " + errorMsg + """);")
