@@ -6,11 +6,11 @@ Public Partial Class App
         InitializeComponent()
     End Sub
 
-    Private Sub Application_Startup(ByVal o As Object, ByVal e As StartupEventArgs) Handles Me.Startup
+    Private Sub Application_Startup(ByVal sender As Object, ByVal e As StartupEventArgs) Handles Me.Startup
         Me.RootVisual = New MainPage()
     End Sub
 
-    Private Sub Application_Exit(ByVal o As Object, ByVal e As EventArgs) Handles Me.Exit
+    Private Sub Application_Exit(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Exit
 
     End Sub
 
